@@ -1,0 +1,87 @@
+' Form1 is one default instance of My.Forms and Mono's Windows Forms is not safe to drive from two
+' threads at once, so the tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' A copy of stubs/windows in a temp folder, with windir and PATH pointing at it as the start
+''' script sets them, and Form1 as My.Application makes it.
+''' </summary>
+Public Class Host
+    Implements IDisposable
+
+    Public ReadOnly Windir As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
+    Public Shared ReadOnly Tomorrow As String = Date.Today.AddDays(1).ToString("dd/MM/yyyy")
+    Private ReadOnly oldPath As String = Environment.GetEnvironmentVariable("PATH")
+    Private made As Dates.Form1
+
+    Public Sub New()
+        Dim stubs As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until IO.Directory.Exists(IO.Path.Combine(stubs, "stubs"))
+            stubs = IO.Path.GetDirectoryName(stubs.TrimEnd("/"c))
+        Loop
+        Run("cp", "-r " & IO.Path.Combine(stubs, "stubs", "windows") & " " & Windir)
+        Environment.SetEnvironmentVariable("windir", Windir)
+        Environment.SetEnvironmentVariable("PATH", Windir & "/system32:" & oldPath)
+    End Sub
+
+    Public ReadOnly Property Form As Dates.Form1
+        Get
+            If made Is Nothing Then
+                Dim app = Dates.My.MyProject.Application
+                made = Dates.My.MyProject.Forms.Form1
+                made.Show()
+                Application.DoEvents()
+            End If
+            Return made
+        End Get
+    End Property
+
+    Public Shared Function Run(ByVal file As String, ByVal args As String) As String
+        Dim start As New ProcessStartInfo(file, args)
+        start.UseShellExecute = False
+        start.RedirectStandardOutput = True
+        start.RedirectStandardError = True
+        Using p As Process = Process.Start(start)
+            Dim out As String = p.StandardOutput.ReadToEnd() & p.StandardError.ReadToEnd()
+            p.WaitForExit()
+            Return out
+        End Using
+    End Function
+
+    Public Function Schtasks(ByVal args As String) As String
+        Return Run("schtasks.exe", args)
+    End Function
+
+    ''' <summary>Adds a task straight through the stand-in, as if made before the program started.</summary>
+    Public Sub Add(ByVal name As String, ByVal command As String, Optional ByVal more As String = "/sc DAILY /st 10:00")
+        Schtasks("/create /tn " & name & " /tr """ & command & """ " & more & " /sd " & Tomorrow & " /ru me /rp pw")
+    End Sub
+
+    ''' <summary>The fields of a task in the stand-in's /query output.</summary>
+    Public Function Fields(ByVal name As String) As String()
+        For Each row As String In Schtasks("/query /fo csv /nh /v").Split(ControlChars.Lf)
+            If row.Contains("""" & name & """") Then Return row.Trim(""""c).Split(New String() {""","""}, StringSplitOptions.None)
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>A shell script named .bat in windir, returned as a Windows path.</summary>
+    Public Function Script(ByVal name As String, ByVal body As String) As String
+        Dim path As String = IO.Path.Combine(Windir, name)
+        IO.File.WriteAllText(path, "#!/bin/sh" & vbLf & body & vbLf)
+        Run("chmod", "+x """ & path & """")
+        Return path.Replace("/", "\")
+    End Function
+
+    Public Sub SelectTask(ByVal name As String)
+        For Each item As ListViewItem In Form.ListView1.Items
+            item.Selected = (item.Text = name)
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If made IsNot Nothing Then made.Close()
+        Environment.SetEnvironmentVariable("PATH", oldPath)
+        Run("rm", "-rf " & Windir)
+    End Sub
+End Class
