@@ -1131,7 +1131,7 @@ Public Class Form1
                         validMonths2.Add(rawMonth)
                     Else
                         Dim selectedDate As Date = endTextBox.Text
-                        selDate = Strings.Format(selectedDate, "m").Substring(3, 3)
+                        selDate = Strings.Format(selectedDate, "MMMM").Substring(0, 3)
                         selYear = DateAndTime.Year(selectedDate)
 
                         Dim valid0 As Integer = validMonthList2(selDate)
@@ -1199,8 +1199,8 @@ Public Class Form1
     Private Sub logButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles logButton.Click, LogToolStripMenuItem.Click
         My.Application.DoEvents()
         ' Nothing opens when the log file is absent.
-        If File.Exists("c:\windows\schedlgu.txt") Then
-            Shell("C:\Windows\system32\notepad.exe C:\Windows\SchedLgU.Txt", 1)
+        If File.Exists(myWindir & "\SchedLgU.Txt") Then
+            Shell(myWindir & "\system32\notepad.exe " & myWindir & "\SchedLgU.Txt", 1)
         End If
 
     End Sub
@@ -1325,7 +1325,7 @@ Public Class Form1
     End Sub
 
     Private Sub editToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles editToolStripMenuItem.Click
-        Shell("C:\Windows\system32\notepad.exe " & myLocation & "\Scheduler.ini", 1)
+        Shell(myWindir & "\system32\notepad.exe " & myLocation & "\Scheduler.ini", 1)
     End Sub
 
 

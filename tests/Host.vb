@@ -20,8 +20,10 @@ Public Class Host
             stubs = IO.Path.GetDirectoryName(stubs.TrimEnd("/"c))
         Loop
         Run("cp", "-r " & IO.Path.Combine(stubs, "stubs", "windows") & " " & Windir)
+        Run("rm", "-rf " & Windir & "/Tasks " & Windir & "/SchedLgU.Txt")
         Environment.SetEnvironmentVariable("windir", Windir)
         Environment.SetEnvironmentVariable("PATH", Windir & "/system32:" & oldPath)
+        Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", Windir & "/hh.exe")
     End Sub
 
     Public ReadOnly Property Form As Dates.Form1
@@ -71,6 +73,30 @@ Public Class Host
         IO.File.WriteAllText(path, "#!/bin/sh" & vbLf & body & vbLf)
         Run("chmod", "+x """ & path & """")
         Return path.Replace("/", "\")
+    End Function
+
+    ''' <summary>Puts a script in place of the stand-in at path (under windir) that writes its arguments to path.args.</summary>
+    Public Function Record(ByVal path As String) As String
+        Script(path, "echo ""$*"" >> """ & Windir & "/" & path & ".args""")
+        Return IO.Path.Combine(Windir, path & ".args")
+    End Function
+
+    ''' <summary>The lines that a script of Record wrote, once it has written any.</summary>
+    Public Shared Function Recorded(ByVal args As String, Optional ByVal lines As Integer = 1) As String()
+        For wait As Integer = 1 To 100
+            If IO.File.Exists(args) AndAlso IO.File.ReadAllLines(args).Length >= lines Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Threading.Thread.Sleep(300)
+        Return IO.File.ReadAllLines(args)
+    End Function
+
+    ''' <summary>Types text into box and leaves it, which raises its check; False when the check keeps the focus.</summary>
+    Public Shared Function Leave(ByVal box As Control, ByVal text As String) As Boolean
+        box.Text = text
+        Dim e As New ComponentModel.CancelEventArgs()
+        GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {e})
+        Return Not e.Cancel
     End Function
 
     Public Sub SelectTask(ByVal name As String)

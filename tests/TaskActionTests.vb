@@ -39,8 +39,7 @@ Public Class TaskActionTests
         Using host As New Host()
             host.Add("Job001", "C:\a.exe")
             host.Add("Job003", "C:\a.exe")
-            host.Form.pswdTextBox.Text = "secret"
-            host.Form.commandTextbox.Focus()
+            Host.Leave(host.Form.pswdTextBox, "secret")
             Fill(host.Form, "C:\a.exe", "DAILY")
             host.Form.createToolStripMenuItem.PerformClick()
             Assert.Equal("SUCCESS: The scheduled task ""Job002"" has been created." & vbLf, host.Form.schedLabel.Text)
