@@ -24,6 +24,7 @@ Public Class Host
         Environment.SetEnvironmentVariable("windir", Windir)
         Environment.SetEnvironmentVariable("PATH", Windir & "/system32:" & oldPath)
         Environment.SetEnvironmentVariable("MONO_HELP_VIEWER", Windir & "/hh.exe")
+        Environment.SetEnvironmentVariable("ALSA_CONFIG_PATH", IO.Path.Combine(stubs, "stubs", "asound.conf"))
     End Sub
 
     Public ReadOnly Property Form As Dates.Form1
