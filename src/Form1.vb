@@ -1009,9 +1009,6 @@ Public Class Form1
                 ' Clear error message.
                 ErrorProvider1.Clear()
                 e.Cancel = False
-                ' Accepting a number sets Tag back to "Names". The next validation reads names
-                ' unless an interval handler sets "Numbers" again.
-                dayTextBox.Tag = "Names"
             End If
 
             '.... Else if not an integer...

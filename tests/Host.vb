@@ -92,11 +92,16 @@ Public Class Host
         Return IO.File.ReadAllLines(args)
     End Function
 
+    ''' <summary>Raises an event of a control through its protected On... method, as a user's act would.</summary>
+    Public Shared Sub Raise(ByVal control As Control, ByVal method As String, ByVal e As EventArgs)
+        control.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {e})
+    End Sub
+
     ''' <summary>Types text into box and leaves it, which raises its check; False when the check keeps the focus.</summary>
     Public Shared Function Leave(ByVal box As Control, ByVal text As String) As Boolean
         box.Text = text
         Dim e As New ComponentModel.CancelEventArgs()
-        GetType(Control).GetMethod("OnValidating", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(box, {e})
+        Raise(box, "OnValidating", e)
         Return Not e.Cancel
     End Function
 

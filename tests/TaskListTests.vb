@@ -51,11 +51,10 @@ Public Class TaskListTests
             host.Add("Job001", "C:\a.exe", "/sc DAILY /st 11:00")
             host.Add("Job002", "C:\a.exe", "/sc DAILY /st 09:00")
             Dim list As ListView = host.Form.ListView1
-            Dim click = GetType(ListView).GetMethod("OnColumnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            click.Invoke(list, {New ColumnClickEventArgs(6)})
+            Host.Raise(list, "OnColumnClick", New ColumnClickEventArgs(6))
             Assert.Equal({"Job002", "Job001"}, list.Items.Cast(Of ListViewItem).Select(Function(item) item.Text))
             Assert.Equal(0, list.Columns(0).ImageIndex)
-            click.Invoke(list, {New ColumnClickEventArgs(6)})
+            Host.Raise(list, "OnColumnClick", New ColumnClickEventArgs(6))
             Assert.Equal({"Job001", "Job002"}, list.Items.Cast(Of ListViewItem).Select(Function(item) item.Text))
             Assert.Equal(1, list.Columns(0).ImageIndex)
         End Using
