@@ -82,12 +82,17 @@ Public Class Host
         Return IO.Path.Combine(Windir, path & ".args")
     End Function
 
-    ''' <summary>The lines that a script of Record wrote, once it has written any.</summary>
-    Public Shared Function Recorded(ByVal args As String, Optional ByVal lines As Integer = 1) As String()
+    ''' <summary>Waits up to ten seconds for what a process started in the background does.</summary>
+    Public Shared Sub WaitFor(ByVal done As Func(Of Boolean))
         For wait As Integer = 1 To 100
-            If IO.File.Exists(args) AndAlso IO.File.ReadAllLines(args).Length >= lines Then Exit For
+            If done() Then Exit Sub
             Threading.Thread.Sleep(100)
         Next
+    End Sub
+
+    ''' <summary>The lines that a script of Record wrote, once it has written the lines expected.</summary>
+    Public Shared Function Recorded(ByVal args As String, Optional ByVal lines As Integer = 1) As String()
+        WaitFor(Function() IO.File.Exists(args) AndAlso IO.File.ReadAllLines(args).Length >= lines)
         Threading.Thread.Sleep(300)
         Return IO.File.ReadAllLines(args)
     End Function

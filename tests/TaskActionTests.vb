@@ -35,7 +35,7 @@ Public Class TaskActionTests
     End Sub
 
     <Fact>
-    Public Sub CreateTakesTheNextFreeJobNumberAndWarnsOnlyWithoutAPassword()
+    Public Sub CreateTakesTheNextFreeJobNumberAndSucceedsWithAPassword()
         Using host As New Host()
             host.Add("Job001", "C:\a.exe")
             host.Add("Job003", "C:\a.exe")
@@ -115,10 +115,7 @@ Public Class TaskActionTests
             host.Form.checkButton.PerformClick()
             Assert.Equal("SUCCESS: Attempted to run the scheduled task ""Job001""." & vbLf, host.Form.schedLabel.Text)
             Dim ran As String = IO.Path.Combine(host.Windir, "ran")
-            For wait As Integer = 1 To 100
-                If IO.File.Exists(ran) Then Exit For
-                Threading.Thread.Sleep(100)
-            Next
+            Host.WaitFor(Function() IO.File.Exists(ran))
             Assert.Equal("one two" & vbLf, IO.File.ReadAllText(ran))
         End Using
     End Sub
@@ -133,10 +130,7 @@ Public Class TaskActionTests
             host.SelectTask("Job001")
             host.Form.endToolStripMenuItem.PerformClick()
             Assert.Equal("SUCCESS: The scheduled task ""Job001"" has been terminated." & vbLf, host.Form.schedLabel.Text)
-            For wait As Integer = 1 To 50
-                If host.Fields("Job001")(3) = "Ready" Then Exit For
-                Threading.Thread.Sleep(100)
-            Next
+            Host.WaitFor(Function() host.Fields("Job001")(3) = "Ready")
             Assert.Equal("Ready", host.Fields("Job001")(3))
             host.SelectTask("Job001")
             host.Form.endToolStripMenuItem.PerformClick()
