@@ -813,7 +813,7 @@ Public Class Form1
         If type.Equals("MONTHLY") Then
 
             Select Case interval
-                Case "1" To "12"
+                Case "1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12"
                     dayLabel.Text = "Day(1-31)"
                     dayTextBox.Enabled = True
                     dayTextBox.Text = "1"

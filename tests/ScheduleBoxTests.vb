@@ -57,7 +57,7 @@ Public Class ScheduleBoxTests
     End Sub
 
     <Theory>
-    <InlineData("1", "Day(1-31)", "1", "")>
+    <InlineData("5", "Day(1-31)", "1", "")>
     <InlineData("", "Day(1-31)", "1", "*")>
     <InlineData("FIRST", "Day(Mon-Sun)", "Mon", "*")>
     <InlineData("LASTDAY", "Day", "", "*")>
@@ -66,7 +66,7 @@ Public Class ScheduleBoxTests
             Dim form As Dates.Form1 = host.Form
             form.typeComboBox.SelectedItem = "MONTHLY"
             Assert.Equal({"FIRST", "SECOND", "THIRD", "FOURTH", "LAST", "LASTDAY"}, form.intervalComboBox.Items.Cast(Of String))
-            form.intervalComboBox.Text = "2"
+            form.intervalComboBox.Text = "FIRST"
             form.intervalComboBox.Text = interval
             Assert.Equal({dayLabel, day, months}, {form.dayLabel.Text, form.dayTextBox.Text, form.monthTextBox.Text})
             Assert.Equal(interval <> "LASTDAY", form.dayTextBox.Enabled)
