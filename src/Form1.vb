@@ -43,6 +43,7 @@ Public Class Form1
 
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        MyCulture = Thread.CurrentThread.CurrentCulture
         If My.User.IsInRole("administrators") = False Then
             MessageBox.Show("Only Administrator accounts can use this application.", "Automatic Task Scheduler", MessageBoxButtons.OK, _
             MessageBoxIcon.Information)
@@ -51,7 +52,6 @@ Public Class Form1
 
         Try
             'Enable dates to be shown as AU, not US
-            MyCulture = Thread.CurrentThread.CurrentCulture
             ' Date text is parsed and formatted day-first from here on, including the
             ' textbox-to-Date conversions and the /sd and /ed values passed to schtasks.
             ' FormClosing restores the saved culture.
