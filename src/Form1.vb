@@ -453,16 +453,18 @@ Public Class Form1
         Dim strFull As String = ""
         Dim cnt As Integer = ListView1.SelectedItems.Count
 
-        For Each indx As Integer In listViewSelections
+        ' Walks the selection from the bottom row up, so that removing a row for Delete does not
+        ' shift the rows still to come.
+        For Each indx As Integer In listViewSelections.Cast(Of Integer).Reverse()
             Dim scdName As String = ListView1.Items(indx).SubItems(0).Text
             If schedulercheckBox.Text = ("&Delete") Then
                 ListView1.Items.RemoveAt(indx)
                 jobDictionary.Remove(scdName)
             End If
             schedLabel.Text = ""
-            ' Only the last selected name is kept, so Delete, Change, Test Run and End each target
-            ' a single task.
-            strFull = scdName
+            ' Only the bottom selected name, the first walked, is kept, so Delete, Change, Test Run
+            ' and End each target a single task.
+            If strFull = "" Then strFull = scdName
         Next indx
 
         myProcess = New Process

@@ -164,4 +164,18 @@ Public Class TaskActionTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DeleteWithTwoRowsSelectedDeletesTheBottomOneAndNoOther()
+        Using host As New Host()
+            For Each name As String In {"Job001", "Job002", "Job003"}
+                host.Add(name, "C:\a.exe")
+            Next
+            host.Form.ListView1.Items(0).Selected = True
+            host.Form.ListView1.Items(1).Selected = True
+            host.Form.deleteButton.PerformClick()
+            Assert.Equal("SUCCESS: The scheduled task ""Job002"" was deleted." & vbLf, host.Form.schedLabel.Text)
+            Assert.Equal({"Job001", "Job003"}, host.Form.ListView1.Items.Cast(Of ListViewItem).Select(Function(item) item.Text))
+        End Using
+    End Sub
+
 End Class
