@@ -110,6 +110,18 @@ Public Class Host
         Return Not e.Cancel
     End Function
 
+    ''' <summary>Hands the first form other than Form1 that opens, a modal box or dialog, to answer; the box's own message loop runs the timer.</summary>
+    Public Shared Sub WhenABoxOpens(ByVal answer As Action(Of Form))
+        Dim timer As New Timer()
+        AddHandler timer.Tick, Sub()
+                                   Dim box As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(open) Not TypeOf open Is Dates.Form1)
+                                   If box Is Nothing Then Exit Sub
+                                   timer.Stop()
+                                   answer(box)
+                               End Sub
+        timer.Start()
+    End Sub
+
     Public Sub SelectTask(ByVal name As String)
         For Each item As ListViewItem In Form.ListView1.Items
             item.Selected = (item.Text = name)

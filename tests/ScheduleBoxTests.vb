@@ -152,19 +152,15 @@ Public Class ScheduleBoxTests
     Public Sub BrowseFillsCommandWithTheChosenFile()
         Using host As New Host()
             Dim chosen As String = host.Script("pick.bat", "true").Replace("\", "/")
-            Dim timer As New Timer()
-            AddHandler timer.Tick, Sub()
-                                       Dim dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(open) open.Text = "Open")
-                                       If dialog Is Nothing Then Exit Sub
-                                       timer.Stop()
-                                       dialog.ActiveControl.Text = chosen
-                                       dialog.Controls.OfType(Of Button).First(Function(button) button.Text = "Open").PerformClick()
-                                   End Sub
-            timer.Start()
+            Dim choose As Action(Of Form) = Sub(dialog)
+                                                dialog.ActiveControl.Text = chosen
+                                                dialog.Controls.OfType(Of Button).First(Function(button) button.Text = "Open").PerformClick()
+                                            End Sub
+            Host.WhenABoxOpens(choose)
             host.Form.browseButton.PerformClick()
             Assert.Equal(chosen, host.Form.commandTextbox.Text)
             host.Form.commandTextbox.Text = ""
-            timer.Start()
+            Host.WhenABoxOpens(choose)
             host.Form.browseToolStripMenuItem.PerformClick()
             Assert.Equal(chosen, host.Form.commandTextbox.Text)
         End Using

@@ -14,18 +14,13 @@ Public Class StartTests
         Dim principal As Security.Principal.IPrincipal = Threading.Thread.CurrentPrincipal
         Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Dim told As Boolean = False
-        Dim timer As New Timer()
-        AddHandler timer.Tick, Sub()
-                                   Dim box As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(open) Not TypeOf open Is Dates.Form1)
-                                   If box Is Nothing Then Exit Sub
-                                   timer.Stop()
-                                   told = (box.Text = "Automatic Task Scheduler")
-                                   box.Controls.OfType(Of Button).First().PerformClick()
-                               End Sub
         Threading.Thread.CurrentPrincipal = New Security.Principal.GenericPrincipal(New Security.Principal.GenericIdentity("guest"), {})
         Try
             Using host As New Host()
-                timer.Start()
+                Host.WhenABoxOpens(Sub(box)
+                                       told = (box.Text = "Automatic Task Scheduler")
+                                       box.Controls.OfType(Of Button).First().PerformClick()
+                                   End Sub)
                 Assert.True(host.Form.IsDisposed)
                 Assert.True(told)
             End Using
