@@ -30,7 +30,6 @@ Public Class Host
     Public ReadOnly Property Form As Dates.Form1
         Get
             If made Is Nothing Then
-                Dim app = Dates.My.MyProject.Application
                 made = Dates.My.MyProject.Forms.Form1
                 made.Show()
                 Application.DoEvents()
