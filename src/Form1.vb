@@ -369,6 +369,7 @@ Public Class Form1
                 End If
 
             Loop Until strHeader Is Nothing
+            ListView1.Sort()
 
 
         Catch ex As Exception

@@ -61,7 +61,7 @@ Public Class TaskListTests
     End Sub
 
     <Fact>
-    Public Sub AReloadAfterSortingByTypeListsEveryTaskWholeAndTheNextColumnClickSorts()
+    Public Sub AReloadAfterSortingByTypeListsEveryTaskWholeInTypeOrderAndTheNextColumnClickSorts()
         Using host As New Host()
             host.Add("Job001", "C:\a.exe", "/sc WEEKLY /d MON /st 10:00")
             host.Add("Job002", "C:\a.exe")
@@ -69,7 +69,7 @@ Public Class TaskListTests
             Dim list As ListView = host.Form.ListView1
             Host.Raise(list, "OnColumnClick", New ColumnClickEventArgs(1))
             host.Form.RefreshToolStripMenuItem.PerformClick()
-            Assert.Equal({"Job001 WEEKLY 7", "Job002 DAILY 7", "Job003 ONCE 7"}, list.Items.Cast(Of ListViewItem).Select(Function(item) item.Text & " " & item.SubItems(1).Text & " " & item.SubItems.Count).OrderBy(Function(row) row))
+            Assert.Equal({"Job002 DAILY 7", "Job003 ONCE 7", "Job001 WEEKLY 7"}, list.Items.Cast(Of ListViewItem).Select(Function(item) item.Text & " " & item.SubItems(1).Text & " " & item.SubItems.Count))
             Host.Raise(list, "OnColumnClick", New ColumnClickEventArgs(0))
             Assert.Equal({"Job001", "Job002", "Job003"}, list.Items.Cast(Of ListViewItem).Select(Function(item) item.Text))
         End Using
