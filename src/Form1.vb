@@ -612,6 +612,8 @@ Public Class Form1
 
         Catch ex As Exception
             schedLabel.Text = "Error: 0409"
+            QueryValues()
+            Exit Sub
         End Try
 
         Try
@@ -1292,7 +1294,7 @@ Public Class Form1
     Private Sub browseButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles browseButton.Click, browseToolStripMenuItem.Click
 
         OpenFileDialog1.Filter = "exe files (*.exe)|*.exe|All files (*.*)|*.*"
-        OpenFileDialog1.InitialDirectory = "%programFiles%"
+        OpenFileDialog1.InitialDirectory = Environment.ExpandEnvironmentVariables("%programFiles%")
 
 
         OpenFileDialog1.FileName = ""
