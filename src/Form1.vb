@@ -10,17 +10,16 @@ Imports System.Text.RegularExpressions
 Public Class Form1
     Dim strToday As String = ""
     ''' <summary>
-    ''' i is the row counter for QueryValues. The loop at ListView1_SelectedIndexChanged and
-    ''' monthTextBox_Validating declare their own i.
+    ''' jobCount is the row counter for QueryValues.
     ''' </summary>
-    Dim i As Int32 = 0
+    Dim jobCount As Int32 = 0
     ''' <summary>
     ''' Rows live in the last dimension because ReDim Preserve can only grow the last one. Columns
-    ''' 0-20 are fixed. i is 0 at this point, so the array starts with a single row.
+    ''' 0-20 are fixed. jobCount is 0 at this point, so the array starts with a single row.
     ''' </summary>
-    Dim headers(20, i) As String
+    Dim jobFields(20, jobCount) As String
     ''' <summary>
-    ''' Maps a task name to its row in headers. Names differing only in case share one key.
+    ''' Maps a task name to its row in jobFields. Names differing only in case share one key.
     ''' </summary>
     Dim jobDictionary As Dictionary(Of String, Int32) = New Dictionary(Of String, Int32)(StringComparer.CurrentCultureIgnoreCase)
     Dim value As Integer = 0
@@ -189,7 +188,7 @@ Public Class Form1
                     End If
 
                     'Is LastRun = "Failed to run"
-                    If headers(1, row).Contains("Failed") Then
+                    If jobFields(1, row).Contains("Failed") Then
                         schedLabel.ForeColor = Color.Red
                         failedToRun = " (Failed to run)"
                     Else
@@ -197,7 +196,7 @@ Public Class Form1
                         failedToRun = ""
                     End If
 
-                    strMsg = "Schedule: (" & strJ & ") " & headers(10, row) & failedToRun
+                    strMsg = "Schedule: (" & strJ & ") " & jobFields(10, row) & failedToRun
                     'Set maximum length of one line message to 95 characters
                     If strMsg.Length > 95 Then
                         ' Breaks at the last space at or before position 95. A 120-character
@@ -213,7 +212,7 @@ Public Class Form1
                     parametersTextBox.Text = ""
                     commandTextbox.Text = ""
 
-                    strTask = headers(7, row) & " "
+                    strTask = jobFields(7, row) & " "
                     ' Group 1 is a backslash, then a file name, then a 2-4 character extension.
                     ' parms is everything after it.
                     pattern = "(\\[^\\:/]+\.[a-z0-9]{2,4})(?<parms>.*)$"
@@ -269,106 +268,104 @@ Public Class Form1
 
 
     ''' <summary>
-    ''' Rebuilds ListView1, headers and jobDictionary from schtasks output. Afterwards the shared i
+    ''' Rebuilds ListView1, jobFields and jobDictionary from schtasks output. Afterwards jobCount
     ''' equals the number of listed jobs.
     ''' </summary>
     Private Sub QueryValues()
         Dim sr As StreamReader
-        Dim strHeader As String
+        Dim csvLine As String
         Dim strParts As String()
-        Dim LastRun, House, schedAction, start, startTime, taskState, nextRun, numRuns, termStat, idleVal, delStartTime, runDays, mins, maxRun, stateVal As String
-        Dim delEnd As Date
-        i = 0
+        Dim taskName, schedule, taskToRun, startIn, scheduleType, startTime, days, months, endDate As String
+        Dim startDate As Date
+        jobCount = 0
 
         ListView1.Items.Clear()
         jobDictionary.Clear()
         Dim myProcess As New Process
-        Dim Start2 As New ProcessStartInfo("schtasks.exe")
+        Dim startInfo As New ProcessStartInfo("schtasks.exe")
         Try
-            Start2.UseShellExecute = False
-            Start2.RedirectStandardOutput = True
-            Start2.RedirectStandardError = True
-            Start2.CreateNoWindow = True
+            startInfo.UseShellExecute = False
+            startInfo.RedirectStandardOutput = True
+            startInfo.RedirectStandardError = True
+            startInfo.CreateNoWindow = True
             ' Asks for CSV with no header row and verbose fields. The field positions read below
             ' depend on this exact argument set.
-            Start2.Arguments = " /query /fo csv /nh /v"
-            myProcess.StartInfo = Start2
+            startInfo.Arguments = " /query /fo csv /nh /v"
+            myProcess.StartInfo = startInfo
             myProcess.Start()
             sr = myProcess.StandardOutput
             ' The first output line is read here and dropped, so the loop never sees it.
-            strHeader = sr.ReadLine()
+            csvLine = sr.ReadLine()
             ListView1.BeginUpdate()
 
             Do
-                strHeader = sr.ReadLine
+                csvLine = sr.ReadLine
                 ' In VB a Nothing string equals "", so the end of output also leaves here. Reading
                 ' stops at the first blank line even if more rows follow it.
-                If strHeader = "" Then
+                If csvLine = "" Then
                     Exit Do
                 End If
                 ' Splits on quote-comma-quote, so a comma inside a quoted field does not split it.
                 ' The first field keeps its opening quote and the last keeps its closing quote.
                 ' For example, "a","Job001","b" gives "a, Job001 and b".
-                strParts = Split(strHeader, """,""")
+                strParts = Split(csvLine, """,""")
 
                 ' Only tasks whose name starts with "JOB" in any case are listed. These are the
                 ' JobNNN names that CreateButton_Click gives the tasks it makes.
                 If strParts(1).ToUpper.StartsWith("JOB") Then
-                    stateVal = strParts(1)
-                    schedAction = strParts(7) & "."
-                    LastRun = strParts(3)
-                    idleVal = strParts(8)
-                    house = strParts(9)
-                    taskState = strParts(12)
-                    termStat = strParts(13)
+                    taskName = strParts(1)
+                    schedule = strParts(7) & "."
+                    taskToRun = strParts(8)
+                    startIn = strParts(9)
+                    scheduleType = strParts(12)
+                    startTime = strParts(13)
                     ' Assigning the text to a Date converts it with the current culture. A field
                     ' that is not a date throws, and the Catch ends the listing with only the rows
                     ' read so far.
-                    delEnd = strParts(14)
-                    runDays = strParts(15)
-                    start = strParts(16)
-                    nextRun = strParts(17)
-                    maxRun = strParts(21)
+                    startDate = strParts(14)
+                    endDate = strParts(15)
+                    days = strParts(16)
+                    months = strParts(17)
 
-                    headers(1, i) = taskState
-                    headers(2, i) = nextRun
-                    headers(3, i) = start
-                    headers(4, i) = delEnd
-                    headers(5, i) = runDays
-                    headers(6, i) = termStat
-                    headers(7, i) = idleVal
-                    headers(10, i) = schedAction
-                    headers(11, i) = house
+                    jobFields(1, jobCount) = scheduleType
+                    jobFields(2, jobCount) = months
+                    jobFields(3, jobCount) = days
+                    jobFields(4, jobCount) = startDate
+                    jobFields(5, jobCount) = endDate
+                    jobFields(6, jobCount) = startTime
+                    jobFields(7, jobCount) = taskToRun
+                    jobFields(10, jobCount) = schedule
+                    jobFields(11, jobCount) = startIn
 
                     ' ListView1_SelectedIndexChanged looks for "Failed" in this column to turn the
                     ' status red.
                     If strParts(2).Contains("Never") Then
-                        headers(1, i) = "Failed to run"
+                        jobFields(1, jobCount) = "Failed to run"
                     End If
 
                     Dim newItem As ListViewItem
-                    newItem = ListView1.Items.Add(stateVal)
-                    newItem.SubItems.Add(headers(1, i))
-                    newItem.SubItems.Add(headers(2, i))
-                    newItem.SubItems.Add(headers(3, i))
-                    newItem.SubItems.Add(headers(4, i))
-                    newItem.SubItems.Add(headers(5, i))
-                    newItem.SubItems.Add(headers(6, i))
+                    newItem = ListView1.Items.Add(taskName)
+                    newItem.SubItems.Add(jobFields(1, jobCount))
+                    newItem.SubItems.Add(jobFields(2, jobCount))
+                    newItem.SubItems.Add(jobFields(3, jobCount))
+                    newItem.SubItems.Add(jobFields(4, jobCount))
+                    newItem.SubItems.Add(jobFields(5, jobCount))
+                    newItem.SubItems.Add(jobFields(6, jobCount))
 
                     newItem = Nothing
                     ' The first row with a given name wins, compared without case. A later
                     ' duplicate still gets a list row but no dictionary entry.
-                    If jobDictionary.TryGetValue(stateVal, value) = False Then
-                        jobDictionary.Add(stateVal, i)
+                    If jobDictionary.TryGetValue(taskName, value) = False Then
+                        jobDictionary.Add(taskName, jobCount)
                     End If
-                    i = i + 1
+                    jobCount = jobCount + 1
 
                     ' Adds one empty row after each job, so the array always keeps one spare row
-                    ' and row i lines up with the value stored in jobDictionary.
-                    ReDim Preserve headers(20, i)
+                    ' and row jobCount lines up with the value stored in jobDictionary.
+                    ReDim Preserve jobFields(20, jobCount)
                 End If
 
-            Loop Until strHeader Is Nothing
+            Loop Until csvLine Is Nothing
             ListView1.Sort()
 
 
