@@ -106,7 +106,6 @@ Public Class Form1
         Dim startDate As Date
         Dim endDate As Date
         Dim diff As Integer
-        Dim eMSG As String
 
         'Clear TimeTextBox
         timeTextBox.Text = ""
@@ -130,8 +129,6 @@ Public Class Form1
             System.Media.SystemSounds.Beep.Play()
         Else
 
-            'Has user selected Feb 29th?
-            Dim monthDay As String = Mid((e.Start).ToString(), 1, 2)
             schedLabel.Text = ""
 
             'Test wether Start Date is later than End Date
@@ -164,14 +161,11 @@ Public Class Form1
 
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
         Dim selections As ListView.SelectedIndexCollection = ListView1.SelectedIndices
-        Dim cmd, strMsg, msg As String
-        cmd = ""
+        Dim strMsg As String
         Dim row As String = ""
         Dim failedToRun As String = ""
         Dim charPos As Integer
-        Dim pattern, str, strTask, strJ As String
-        Dim strParams As String
-        Dim value As Integer
+        Dim pattern, strTask, strJ As String
 
 
         If ListView1.SelectedItems.Count > 0 Then
@@ -388,19 +382,15 @@ Public Class Form1
     ''' </summary>
     Private Sub CreateButton_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles checkButton.Click, deleteButton.Click, changeButton.Click, CreateButton.Click, createToolStripMenuItem.Click, deleteToolStripMenuItem.Click, changeToolStripMenuItem.Click, testToolStripMenuItem.Click, endToolStripMenuItem.Click
         Dim cmdTextBox As String
-        Dim cmd, cmdParm As String
-        Dim job As String
+        Dim cmd As String
         Dim schedulercheckBox As Object
-        Dim startTime As String
         Dim myProcess As Process
         Dim Start1 As ProcessStartInfo
         Dim errorOutput As StreamReader
         Dim outPut As StreamReader
-        Dim ERR_STR, SCHED_STR, FULL_STR, TaskInterval As String
+        Dim ERR_STR, SCHED_STR, TaskInterval As String
         Dim howOften, scdate, scday, scmonth, scProg, sedate, sstime As String
-        Dim row As String
         Dim selectIndx As Int32
-        Dim query As String
         Dim schedName As String
 
         cmdTextBox = commandTextbox.Text
@@ -447,7 +437,6 @@ Public Class Form1
         End If
 
         Dim listViewSelections As ListView.SelectedIndexCollection = ListView1.SelectedIndices
-        job = ""
         Dim strFull As String = ""
         Dim cnt As Integer = ListView1.SelectedItems.Count
 
@@ -1091,7 +1080,6 @@ Public Class Form1
 
     Private Sub monthTextBox_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles monthTextBox.Validating
         Dim validMonths, validMonthList(), enteredMonths() As String
-        Dim i As Integer
         Dim validMonthList2 As New Dictionary(Of String, Integer)(StringComparer.CurrentCultureIgnoreCase)
         validMonthList2.Add("JAN", 1)
         validMonthList2.Add("FEB", 2)
