@@ -101,7 +101,7 @@ Public Class Form1
         ListView1.Columns(0).ImageIndex = 1
     End Sub
 
-    Private Sub MonthCalendar1_DateSelected(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles calendar.DateSelected
+    Private Sub calendar_DateSelected(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles calendar.DateSelected
 
         Dim startDate As Date
         Dim endDate As Date
@@ -788,11 +788,10 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' This handles TextChanged despite its name. It runs on every keystroke and on every
-    ''' assignment to intervalComboBox.Text, including the ones in
-    ''' typeComboBox_SelectedIndexChanged.
+    ''' Runs on every keystroke and on every assignment to intervalComboBox.Text, including the
+    ''' ones in typeComboBox_SelectedIndexChanged.
     ''' </summary>
-    Private Sub intervalComboBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles intervalComboBox.TextChanged
+    Private Sub intervalComboBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles intervalComboBox.TextChanged
         '---Make sure interval is appropriate to the corresponding type---
         Dim type, interval As String
 
