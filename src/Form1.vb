@@ -165,7 +165,7 @@ Public Class Form1
         Dim row As String = ""
         Dim failedToRun As String = ""
         Dim charPos As Integer
-        Dim pattern, strTask, strJ As String
+        Dim pattern, taskToRun, taskName As String
 
 
         If ListView1.SelectedItems.Count > 0 Then
@@ -175,10 +175,10 @@ Public Class Form1
                 ' With several rows selected, each pass overwrites the label and boxes, so the
                 ' last one processed is what shows.
                 For Each i As Integer In selections
-                    strJ = ListView1.Items(i).SubItems(0).Text
+                    taskName = ListView1.Items(i).SubItems(0).Text
 
-                    If jobDictionary.ContainsKey(strJ) Then
-                        row = jobDictionary(strJ)
+                    If jobDictionary.ContainsKey(taskName) Then
+                        row = jobDictionary(taskName)
                     End If
 
                     'Is LastRun = "Failed to run"
@@ -190,7 +190,7 @@ Public Class Form1
                         failedToRun = ""
                     End If
 
-                    strMsg = "Schedule: (" & strJ & ") " & jobFields(10, row) & failedToRun
+                    strMsg = "Schedule: (" & taskName & ") " & jobFields(10, row) & failedToRun
                     'Set maximum length of one line message to 95 characters
                     If strMsg.Length > 95 Then
                         ' Breaks at the last space at or before position 95. A 120-character
@@ -206,12 +206,12 @@ Public Class Form1
                     parametersTextBox.Text = ""
                     commandTextbox.Text = ""
 
-                    strTask = jobFields(7, row) & " "
+                    taskToRun = jobFields(7, row) & " "
                     ' Group 1 is a backslash, then a file name, then a 2-4 character extension.
                     ' parms is everything after it.
                     pattern = "(\\[^\\:/]+\.[a-z0-9]{2,4})(?<parms>.*)$"
                     Dim MyRegex As New System.Text.RegularExpressions.Regex(pattern, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
-                    Dim match As System.Text.RegularExpressions.Match = MyRegex.Match(strTask)
+                    Dim match As System.Text.RegularExpressions.Match = MyRegex.Match(taskToRun)
                     If match.Success = True Then
                         ' $` is the text before the match, so together with $1 this gives the full
                         ' path up to the extension. For example, "C:\Tools\run.exe /x " gives
@@ -381,19 +381,19 @@ Public Class Form1
     ''' control into a no-op.
     ''' </summary>
     Private Sub CreateButton_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles checkButton.Click, deleteButton.Click, changeButton.Click, CreateButton.Click, createToolStripMenuItem.Click, deleteToolStripMenuItem.Click, changeToolStripMenuItem.Click, testToolStripMenuItem.Click, endToolStripMenuItem.Click
-        Dim cmdTextBox As String
+        Dim commandText As String
         Dim cmd As String
-        Dim schedulercheckBox As Object
+        Dim clickedItem As Object
         Dim myProcess As Process
-        Dim Start1 As ProcessStartInfo
+        Dim startInfo As ProcessStartInfo
         Dim errorOutput As StreamReader
         Dim outPut As StreamReader
         Dim ERR_STR, SCHED_STR, TaskInterval As String
-        Dim howOften, scdate, scday, scmonth, scProg, sedate, sstime As String
-        Dim selectIndx As Int32
+        Dim howOften, scdate, scday, scmonth, scType, sedate, sstime As String
+        Dim jobNumber As Int32
         Dim schedName As String
 
-        cmdTextBox = commandTextbox.Text
+        commandText = commandTextbox.Text
         ' A command path containing a space is wrapped in escaped quotes so it stays one token
         ' inside the outer quotes added below. For example, C:\My Tools\a.exe becomes \"C:\My
         ' Tools\a.exe\".
@@ -423,56 +423,51 @@ Public Class Form1
         cmd = """" & commandTextbox.Text & commandParms & """"
         ' The box gets back the user's own text, so the quoting and the Multi expansion never show
         ' in the form. The Create check below reads this restored text.
-        commandTextbox.Text = cmdTextBox
+        commandTextbox.Text = commandText
 
         '---Change/Cancel/Delete/TestRun Job---
 
-        'Is toolstrip or button in startPanel
-        If TypeOf sender Is Button Then
-            ' Both branches leave schedulercheckBox typed as Object, and its Text is read
-            ' late-bound. Late binding only compiles while Option Strict stays off.
-            schedulercheckBox = CType(sender, Button)
-        Else
-            schedulercheckBox = CType(sender, ToolStripMenuItem)
-        End If
+        ' A Button or a ToolStripMenuItem. Its Text is read late-bound, which only compiles
+        ' while Option Strict stays off.
+        clickedItem = sender
 
         Dim listViewSelections As ListView.SelectedIndexCollection = ListView1.SelectedIndices
-        Dim strFull As String = ""
+        Dim selectedTask As String = ""
         Dim cnt As Integer = ListView1.SelectedItems.Count
 
         ' Walks the selection from the bottom row up, so that removing a row for Delete does not
         ' shift the rows still to come.
         For Each indx As Integer In listViewSelections.Cast(Of Integer).Reverse()
             Dim scdName As String = ListView1.Items(indx).SubItems(0).Text
-            If schedulercheckBox.Text = ("&Delete") Then
+            If clickedItem.Text = ("&Delete") Then
                 ListView1.Items.RemoveAt(indx)
                 jobDictionary.Remove(scdName)
             End If
             schedLabel.Text = ""
             ' Only the bottom selected name, the first walked, is kept, so Delete, Change, Test Run
             ' and End each target a single task.
-            If strFull = "" Then strFull = scdName
+            If selectedTask = "" Then selectedTask = scdName
         Next indx
 
         myProcess = New Process
-        Start1 = New ProcessStartInfo("schtasks.exe")
-        Start1.UseShellExecute = False
-        Start1.RedirectStandardOutput = True
-        Start1.RedirectStandardError = True
-        Start1.CreateNoWindow = True
+        startInfo = New ProcessStartInfo("schtasks.exe")
+        startInfo.UseShellExecute = False
+        startInfo.RedirectStandardOutput = True
+        startInfo.RedirectStandardError = True
+        startInfo.CreateNoWindow = True
 
         Try
             ' These Case strings must match the captions exactly, "&" included, for example
             ' "C&reate" and "Test R&un". Any other caption exits at Case Else without running
             ' schtasks.
-            Select Case schedulercheckBox.Text
+            Select Case clickedItem.Text
                 Case "C&reate"
                     If startTextBox.Text = "" Or commandTextbox.Text = "" Then
                         schedLabel.ForeColor = Color.Red
                         schedLabel.Text = "ERROR: Start Date or Command missing."
                         System.Media.SystemSounds.Beep.Play()
                         QueryValues()
-                        commandTextbox.Text = cmdTextBox
+                        commandTextbox.Text = commandText
                         Exit Sub
                     End If
                     If timeTextBox.Text = "" And typeComboBox.Text <> ("OnIdle") And typeComboBox.Text <> ("OnStart") And typeComboBox.Text <> ("OnLogon") Then
@@ -484,19 +479,19 @@ Public Class Form1
                         schedLabel.ForeColor = Color.Blue
                         schedLabel.Text = ""
                         schedName = ""
-                        selectIndx = 0
+                        jobNumber = 0
 
                         ' Takes the first free number from 1 up. With Job001 and Job003 present
                         ' this gives Job002. PadLeft only pads to 3 digits, so the 1000th name is
                         ' Job1000. The lookup ignores case.
                         Do
-                            selectIndx += 1
-                            schedName = "Job" & CStr(selectIndx).PadLeft(3, "0")
+                            jobNumber += 1
+                            schedName = "Job" & CStr(jobNumber).PadLeft(3, "0")
                         Loop Until jobDictionary.TryGetValue(schedName, value) = False
 
                         'take schedule options and construct command line 
                         TaskInterval = intervalComboBox.Text
-                        scProg = typeComboBox.Text
+                        scType = typeComboBox.Text
                         sedate = " /ed " & endTextBox.Text
                         scday = " /d " & dayTextBox.Text
                         scdate = " /sd " & startTextBox.Text
@@ -506,7 +501,7 @@ Public Class Form1
                         howOften = ""
                         ' These Case strings must match the typeComboBox items exactly, case
                         ' included, for example "Minute" and "ONCE".
-                        Select Case scProg
+                        Select Case scType
                             Case "DAILY", "Minute", "Hourly"
                                 scday = ""
                                 scmonth = ""
@@ -559,7 +554,7 @@ Public Class Form1
 
                         ' pswd holds the last non-empty value accepted by pswdTextBox_Validating
                         ' and is empty until then.
-                        Start1.Arguments = " /create /tn " & schedName & " /tr " & cmd & " /sc " & scProg & scday & sstime & scdate & sedate & howOften & scmonth & " /ru " & strUser & " /rp " & pswd
+                        startInfo.Arguments = " /create /tn " & schedName & " /tr " & cmd & " /sc " & scType & scday & sstime & scdate & sedate & howOften & scmonth & " /ru " & strUser & " /rp " & pswd
                     End If
                     timeTextBox.Text = ""
                 Case "&Delete"
@@ -567,7 +562,7 @@ Public Class Form1
                         commandTextbox.Text = ""
                         parametersTextBox.Text = ""
                         ' /f deletes without the schtasks confirmation prompt.
-                        Start1.Arguments = " /delete /tn " & strFull & " /f"
+                        startInfo.Arguments = " /delete /tn " & selectedTask & " /f"
                         commandTextbox.Enabled = True
                         parametersTextBox.Enabled = True
                     Else : Exit Sub
@@ -576,19 +571,19 @@ Public Class Form1
                     If cnt > 0 Then
                         ' Change replaces only the command and the run-as account. The schedule
                         ' stays as it was.
-                        Start1.Arguments = " /change /tn " & strFull & " /tr " & cmd & " /ru " & strUser & " /rp " & pswd
+                        startInfo.Arguments = " /change /tn " & selectedTask & " /tr " & cmd & " /ru " & strUser & " /rp " & pswd
                     Else : Exit Sub
                     End If
 
                 Case "Test R&un"
                     If cnt > 0 Then
-                        Start1.Arguments = " /run /tn " & strFull
+                        startInfo.Arguments = " /run /tn " & selectedTask
                     Else : Exit Sub
                     End If
 
                 Case "E&nd"
                     If cnt > 0 Then
-                        Start1.Arguments = " /end /tn " & strFull
+                        startInfo.Arguments = " /end /tn " & selectedTask
                     Else : Exit Sub
                     End If
 
@@ -605,7 +600,7 @@ Public Class Form1
         Try
             ' Lets pending paints run before the blocking reads below.
             My.Application.DoEvents()
-            myProcess.StartInfo = Start1
+            myProcess.StartInfo = startInfo
             myProcess.Start()
             outPut = myProcess.StandardOutput
             errorOutput = myProcess.StandardError
