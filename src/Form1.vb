@@ -850,14 +850,14 @@ Public Class Form1
     Private Sub intervalComboBox_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles intervalComboBox.Validating
         Dim invalDays As ArrayList
         Dim validInterval, bound As Integer
-        Dim scrunn As String
+        Dim scType As String
 
 
         Dim maxBoundText As String = intervalComboBox.Tag
         ' Converts the Tag that typeComboBox_SelectedIndexChanged stores as text, for example "52"
         ' for WEEKLY.
         bound = intervalComboBox.Tag
-        scrunn = typeComboBox.Text
+        scType = typeComboBox.Text
         invalDays = New ArrayList
         invalDays.Add("FIRST")
         invalDays.Add("LAST")
@@ -868,14 +868,14 @@ Public Class Form1
         invalDays.Add("ONLOGON")
 
         ' If nothing entered.
-        If intervalComboBox.Text = "" And scrunn = ("MONTHLY") Then
+        If intervalComboBox.Text = "" And scType = ("MONTHLY") Then
             ErrorProvider1.Clear()
             e.Cancel = False
 
             dayTextBox.Tag = "Numbers"
         Else
             ' WEEKLY and DAILY accept only an integer from 1 to the bound, never blank.
-            If scrunn = ("WEEKLY") Or scrunn = ("DAILY") Then
+            If scType = ("WEEKLY") Or scType = ("DAILY") Then
                 If Int32.TryParse(intervalComboBox.Text, validInterval) Then
 
                     ' Else if value out of range.
@@ -1009,15 +1009,15 @@ Public Class Form1
     Private Sub timeTextBox_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles timeTextBox.Validating
 
 
-        Dim startDate As Date = startTextBox.Tag
-        Dim startDateDefault
+        Dim today As Date = startTextBox.Tag
+        Dim startDate
         Dim result As Date
-        Dim result2, result3 As Date
+        Dim chosenTime, presentTime As Date
 
         If startTextBox.Text = "" Then
-            startDateDefault = startDate
+            startDate = today
         Else
-            startDateDefault = CDate(startTextBox.Text)
+            startDate = CDate(startTextBox.Text)
         End If
 
         ' Test if input string is valid.
@@ -1034,11 +1034,11 @@ Public Class Form1
                 ' FormatDateTime returns only the time text, so converting it back to Date drops
                 ' the calendar date. The comparison below is therefore time of day against time of
                 ' day.
-                result2 = FormatDateTime(result, DateFormat.LongTime)
-                result3 = FormatDateTime(Now(), DateFormat.LongTime)
+                chosenTime = FormatDateTime(result, DateFormat.LongTime)
+                presentTime = FormatDateTime(Now(), DateFormat.LongTime)
 
                 'Get present time & check whether chosen time is historical when Start Date = Today
-                If result2 <= result3 And startDate = startDateDefault Then
+                If chosenTime <= presentTime And today = startDate Then
                     ErrorProvider1.SetError(timeTextBox, "Time must be later than present time(" & Strings.Format(Now(), "HH:mm") & ")")
                     System.Media.SystemSounds.Beep.Play()
                     e.Cancel = True
@@ -1089,14 +1089,14 @@ Public Class Form1
         validMonthList2.Add("DEC", 12)
         validMonthList2.Add("*", 0)
 
-        Dim dateCheck As Integer
+        Dim thisYear As Integer
         Dim validMonths2 As New ArrayList
         enteredMonths = Split(monthTextBox.Text, ",")
 
         'Is this year?
-        dateCheck = DateAndTime.Year(Now)
-        Dim selDate As String = ""
-        Dim selYear As Integer = 0
+        thisYear = DateAndTime.Year(Now)
+        Dim endMonth As String = ""
+        Dim endYear As Integer = 0
 
         For Each rawMonth As String In enteredMonths
 
@@ -1111,20 +1111,20 @@ Public Class Form1
                     If endTextBox.Text = ("") Then
                         validMonths2.Add(rawMonth)
                     Else
-                        Dim selectedDate As Date = endTextBox.Text
-                        selDate = Strings.Format(selectedDate, "MMMM").Substring(0, 3)
-                        selYear = DateAndTime.Year(selectedDate)
+                        Dim endDate As Date = endTextBox.Text
+                        endMonth = Strings.Format(endDate, "MMMM").Substring(0, 3)
+                        endYear = DateAndTime.Year(endDate)
 
-                        Dim valid0 As Integer = validMonthList2(selDate)
+                        Dim endMonthNumber As Integer = validMonthList2(endMonth)
                         If validMonthList2.ContainsKey(rawMonth) = True Then
-                            Dim valid As Integer = validMonthList2(rawMonth)
+                            Dim monthNumber As Integer = validMonthList2(rawMonth)
 
                             'Is rawMonth less than or equal to End Date month
-                            If valid <= valid0 Then
+                            If monthNumber <= endMonthNumber Then
                                 validMonths2.Add(rawMonth)
                             Else
                                 'Is End Date a year later than the present
-                                If selYear > dateCheck Then
+                                If endYear > thisYear Then
                                     validMonths2.Add(rawMonth)
                                 End If
 
@@ -1143,8 +1143,8 @@ Public Class Form1
         If validMonths2.Count = 0 Then
             validMonths = "Valid range is Jan,Feb,Mar,Apr,May,Jun,Jul," & vbCrLf & "Aug,Sep,Oct,Nov,Dec or * for every month."
             'Add a message if EndDate is in the current year
-            If endTextBox.Text <> "" And selYear = dateCheck Then
-                validMonths = validMonths & vbCrLf & "Months cannot be later than " & selDate & "."
+            If endTextBox.Text <> "" And endYear = thisYear Then
+                validMonths = validMonths & vbCrLf & "Months cannot be later than " & endMonth & "."
             End If
 
             ErrorProvider1.SetError(monthTextBox, validMonths)
@@ -1161,8 +1161,7 @@ Public Class Form1
             ReDim validMonthList(0 To validMonths2.Count)
             validMonths2.CopyTo(validMonthList)
             Dim result As String = Join(validMonthList, ",")
-            Dim values As Char = ","c
-            Dim result2 As String = result.TrimEnd(values)
+            Dim result2 As String = result.TrimEnd(","c)
 
             'An * overrules all other values
             If result2.Contains("*") = True Then
