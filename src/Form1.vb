@@ -62,8 +62,7 @@ Public Class Form1
             startTextBox.Tag = strToday
             ' Dates before today cannot be picked in the calendar.
             calendar.MinDate = strToday
-            Dim today As DateTime = DateTime.Now
-            todayLabel.Text = ("Today: " & today.ToString("D")).PadLeft(33, " ")
+            todayLabel.Text = ("Today: " & DateTime.Now.ToString("D")).PadLeft(33, " ")
             AddHandler Me.ListView1.ColumnClick, AddressOf Me.ColumnClick
 
             '---Populate Listview fields---
@@ -645,7 +644,7 @@ Public Class Form1
     End Sub
 
     Private Sub typeComboBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles typeComboBox.SelectedIndexChanged
-        Select Case CStr(typeComboBox.Text)
+        Select Case typeComboBox.Text
             Case "OnLogon", "OnIdle", "OnStart"
                 If typeComboBox.SelectedItem = "OnIdle" Then
                     idleTextBox.Enabled = True
@@ -1235,7 +1234,6 @@ Public Class Form1
 
     Private Sub ContentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContentsToolStripMenuItem.Click
         My.Application.DoEvents()
-        Dim myLocation As String = My.Application.Info.DirectoryPath
         HelpProvider1.HelpNamespace = myLocation & "\Scheduler.chm"
         ' Nothing opens when Scheduler.chm is absent from the program folder.
         If File.Exists(HelpProvider1.HelpNamespace) Then
@@ -1245,7 +1243,6 @@ Public Class Form1
 
     Private Sub IndexToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IndexToolStripMenuItem.Click
         My.Application.DoEvents()
-        Dim myLocation As String = My.Application.Info.DirectoryPath
         HelpProvider1.HelpNamespace = myLocation & "\Scheduler.chm"
         If File.Exists(HelpProvider1.HelpNamespace) Then
             Help.ShowHelpIndex(Me, HelpProvider1.HelpNamespace)
